@@ -106,6 +106,7 @@ Partial Class Form1
         Me.txtCode.BackColor = System.Drawing.Color.White
         Me.txtCode.Name = "txtCode"
         Me.txtCode.Size = New System.Drawing.Size(100, 30)
+        Me.txtCode.Control.MinimumSize = New System.Drawing.Size(100, 0)
         '
         'ToolStripTextBox1
         '
