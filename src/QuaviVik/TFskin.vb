@@ -355,7 +355,7 @@ Public Class TFskin
             Return m_TGSkin
         End Get
         Set(ByVal value As SKIN)
-            m_TGSkin = SKIN.MSN
+            m_TGSkin = value
             ChangSKIN()
         End Set
     End Property
