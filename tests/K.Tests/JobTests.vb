@@ -58,12 +58,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub RefreshFetchesEveryRowAgain()
+    Public Sub RefreshFetchesEveryRowAgainAndColoursItsPrice()
         Dim f As Form1 = NewForm("sh600000,sz000001")
-        SetQuotes(Quote("sh600000", "浦发银行", "10.00", "10.80"), Quote("sz000001", "平安银行", "11.50", "11.20"))
+        SetQuotes(Quote("sh600000", "浦发银行", "10.00", "10.80"), Quote("sz000001", "平安银行", "11.20", "11.20"))
         Raise(f, "Timdgb_Tick")
         Assert.Equal(10.8F, f.DGV.Rows(0).Cells(5).Value)
         Assert.Equal(11.2F, f.DGV.Rows(1).Cells(5).Value)
+        Assert.Equal(Drawing.Color.Red, f.DGV.Rows(0).Cells(5).Style.ForeColor)
+        Assert.Equal(Drawing.Color.FromArgb(255, 0, 220, 80), f.DGV.Rows(1).Cells(5).Style.ForeColor)
         f.Close()
     End Sub
 

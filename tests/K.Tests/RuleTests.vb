@@ -55,16 +55,6 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub PriceIsRedOnlyAboveTheOpen()
-        Dim f As Form1 = NewForm("sh600000,sz000001")
-        SetQuotes(Quote("sh600000", "浦发银行", "10.00", "10.50"), Quote("sz000001", "平安银行", "11.00", "11.00"))
-        Raise(f, "Timdgb_Tick")
-        Assert.Equal(Drawing.Color.Red, f.DGV.Rows(0).Cells(5).Style.ForeColor)
-        Assert.Equal(Drawing.Color.FromArgb(255, 0, 220, 80), f.DGV.Rows(1).Cells(5).Style.ForeColor)
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub AlarmIsOffForBlankOrZeroLimitsUnreachedLimitsAndUntickedRows()
         Dim f As Form1 = NewForm("sh600000")
         Dim row As DataGridViewRow = f.DGV.Rows(0)
