@@ -5,6 +5,14 @@ Imports K线闹铃
 Public Class RuleTests
     Private Const BadCode As String = "检查代码，重新填写！"
 
+    ''' <summary>Starts a new, empty INI file "rules" and gives back its path on this machine.</summary>
+    Private Shared Function NewRulesIni() As String
+        Wordfunc.SetIniFile("rules")
+        Dim file As String = Wordfunc.AppProFileName("rules").Replace("\", "/")
+        IO.File.Delete(file)
+        Return file
+    End Function
+
     Private Shared Function Add(ByVal f As Form1, ByVal code As String) As String
         f.txtCode.Text = code
         Return Answering(DialogResult.OK, Sub() f.ToolStripButton1.PerformClick())
@@ -13,6 +21,7 @@ Public Class RuleTests
     <Fact>
     Public Sub AddChecksLengthAndRejectsUnknownCodes()
         Dim f As Form1 = NewForm()
+        SetQuotes(Quote("sh1234567", "七位代码", "10.00", "10.50"))
         Assert.Null(Add(f, " 60000 "))
         Assert.Equal(BadCode, Add(f, "1234567"))
         Assert.Equal(BadCode, Add(f, "sh999999"))
@@ -94,16 +103,14 @@ Public Class RuleTests
 
     <Fact>
     Public Sub GetIniSWritesTheDefaultForAMissingKey()
-        Wordfunc.SetIniFile("rules")
-        File.Delete(Wordfunc.AppProFileName("rules").Replace("\", "/"))
+        Dim ini As String = NewRulesIni()
         Assert.Equal("x", Wordfunc.GetIniS("Tile", "Missing", "x"))
-        Assert.Equal("[Tile]" & vbCrLf & "Missing=x" & vbCrLf, File.ReadAllText(Wordfunc.AppProFileName("rules").Replace("\", "/")))
+        Assert.Equal("[Tile]" & vbCrLf & "Missing=x" & vbCrLf, File.ReadAllText(ini))
     End Sub
 
     <Fact>
     Public Sub SetIniSReplacesAndAddsKeysAndSections()
-        Wordfunc.SetIniFile("rules")
-        File.Delete(Wordfunc.AppProFileName("rules").Replace("\", "/"))
+        NewRulesIni()
         Wordfunc.SetIniS("A", "Key", "one")
         Wordfunc.SetIniS("B", "Key", "two")
         Wordfunc.SetIniS("A", "Key", "three")
