@@ -2,7 +2,8 @@
 ' 127.0.0.1 on the port given as its first argument; the program reaches it unchanged through
 ' http_proxy. For list=<code> it answers var hq_str_<code>="<fields>"; with the fields that
 ' quotes.txt beside it holds for that code ("" for a code it lacks), and every answer carries a
-' Date header with this machine's time.
+' Date header with this machine's time. It closes the connection after each answer and says so in
+' Proxy-Connection too, the header a client that reached it as a proxy reads.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -35,7 +36,8 @@ Module QuoteServer
             "Date: " & DateTime.UtcNow.ToString("r") & vbCrLf &
             "Content-Type: text/plain; charset=utf-8" & vbCrLf &
             "Content-Length: " & body.Length & vbCrLf &
-            "Connection: close" & vbCrLf & vbCrLf)
+            "Connection: close" & vbCrLf &
+            "Proxy-Connection: close" & vbCrLf & vbCrLf)
         stream.Write(head, 0, head.Length)
         stream.Write(body, 0, body.Length)
     End Sub
