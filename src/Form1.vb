@@ -17,12 +17,15 @@ Public Class Form1
     Private Function GetWebText(ByVal url As String) As String
         Dim myWebClient As WebClient = New WebClient()    '建立一个Web请求实例。
         GetWebText = ""
-        Dim response() As Byte = myWebClient.DownloadData(url)    '获得网站响应的数据。
-        ' Encoding.Default is the system ANSI code page, so names decode correctly only when it
-        ' matches the feed's encoding.
-        GetWebText = System.Text.Encoding.Default.GetString(response)
-        myWebClient.Dispose()
-        myWebClient = Nothing
+        Try
+            Dim response() As Byte = myWebClient.DownloadData(url)    '获得网站响应的数据。
+            ' Encoding.Default is the system ANSI code page, so names decode correctly only when it
+            ' matches the feed's encoding.
+            GetWebText = System.Text.Encoding.Default.GetString(response)
+        Finally
+            myWebClient.Dispose()
+            myWebClient = Nothing
+        End Try
     End Function
     ''' <summary>
     ''' Download errors are not caught here and reach the caller.
@@ -88,7 +91,11 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        AddEquity(Me.txtCode.Text)
+        Try
+            AddEquity(Me.txtCode.Text)
+        Catch ex As WebException
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+        End Try
     End Sub
     Private Sub AddEquity(ByVal Code As String)
         Dim txtMa As String = Trim(Code).ToLower
@@ -151,7 +158,12 @@ Public Class Form1
 
             xRow = Me.DGV.Rows(i)
             If xRow.Cells(3).Value <> "" Then
-                Sina = GetEquityData(DGV.Rows(i).Cells(3).Value)
+                ' A failed download leaves the row as it was until the next refresh.
+                Try
+                    Sina = GetEquityData(DGV.Rows(i).Cells(3).Value)
+                Catch ex As WebException
+                    Continue For
+                End Try
 
                 xRow.Cells(3).Value = Sina.Code
                 xRow.Cells(4).Value = Sina.Name

@@ -38,6 +38,33 @@ Module Harness
         started = True
     End Sub
 
+    ''' <summary>Runs action while quote requests fail to connect; the clock still reads from the stand-in.</summary>
+    Sub QuotesDown(ByVal action As Action)
+        Dim feed As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New DownFeed(feed)
+        Try
+            action()
+        Finally
+            WebRequest.DefaultWebProxy = feed
+        End Try
+    End Sub
+
+    Private Class DownFeed
+        Implements IWebProxy
+        ReadOnly feed As IWebProxy
+        Sub New(ByVal feed As IWebProxy)
+            Me.feed = feed
+        End Sub
+        Public Property Credentials As ICredentials Implements IWebProxy.Credentials
+        Public Function GetProxy(ByVal destination As Uri) As Uri Implements IWebProxy.GetProxy
+            ' Nothing listens on port 1, so a quote request is refused.
+            Return If(destination.AbsolutePath.StartsWith("/list="), New Uri("http://127.0.0.1:1"), feed.GetProxy(destination))
+        End Function
+        Public Function IsBypassed(ByVal host As Uri) As Boolean Implements IWebProxy.IsBypassed
+            Return False
+        End Function
+    End Class
+
     ''' <summary>Writes the feed's data file, one share a line.</summary>
     Sub SetQuotes(ByVal ParamArray lines() As String)
         File.WriteAllLines(Path.Combine(Dir, "quotes.txt"), lines)

@@ -26,6 +26,9 @@ Public Class JobTests
         Assert.Equal("sh600000,sz000001", Codes(f))
         Assert.Equal("浦发银行", f.DGV.Rows(0).Cells(4).Value)
         Assert.Equal(11.0F, f.DGV.Rows(1).Cells(5).Value)
+        f.txtCode.Text = "sz000002"
+        QuotesDown(Sub() Assert.NotNull(Answering(DialogResult.OK, Sub() f.ToolStripButton1.PerformClick())))
+        Assert.Equal("sh600000,sz000001", Codes(f))
         f.Close()
     End Sub
 
@@ -66,6 +69,9 @@ Public Class JobTests
         Assert.Equal(11.2F, f.DGV.Rows(1).Cells(5).Value)
         Assert.Equal(Drawing.Color.Red, f.DGV.Rows(0).Cells(5).Style.ForeColor)
         Assert.Equal(Drawing.Color.FromArgb(255, 0, 220, 80), f.DGV.Rows(1).Cells(5).Style.ForeColor)
+        SetQuotes(Quote("sh600000", "浦发银行", "10.00", "9.00"))
+        QuotesDown(Sub() Raise(f, "Timdgb_Tick"))
+        Assert.Equal(10.8F, f.DGV.Rows(0).Cells(5).Value)
         f.Close()
     End Sub
 
