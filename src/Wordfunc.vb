@@ -48,7 +48,7 @@ Module Wordfunc
     '播放报警声音 
     Sub play(ByVal file As String)
         Dim l As Byte() = Nothing
-        LoadResData(file, l, "")
+        If LoadResData(file, l, "") <> "True" Then Exit Sub
         ' Stopping first cuts off any sound still playing. WaitToComplete then blocks the caller
         ' until this sound ends.
         My.Computer.Audio.Stop()
@@ -74,19 +74,16 @@ Module Wordfunc
     Function CutArray(ByRef A() As Object, ByVal x As Object) As Integer
         Dim i As Integer, n As Integer
         Dim k As Integer
-        ' Matching uses Is, which compares references, not values. After the first match, every
-        ' later element that is not x is shifted down and later matches are skipped. For example
-        ' {p, x, q, x, r} becomes {p, q, r, x, r} and the function returns 3. The array keeps its
-        ' length, and the slots after the count hold leftovers. With no match the full length is
-        ' returned.
+        ' Matching uses Object.Equals, so equal boxed values match. After the first match, every
+        ' later element is shifted down one place. For example {p, x, q, x, r} becomes
+        ' {p, q, x, r, r} and the function returns 4. The array keeps its length, and the slot
+        ' after the count holds a leftover. With no match the full length is returned.
         For k = 0 To A.Length - 1
 
-            If (A(k) Is x) Then
+            If (Object.Equals(A(k), x)) Then
                 For i = k + 1 To A.Length - 1
-                    If (A(i) IsNot x) Then
-                        A(k + n) = A(i)
-                        n = n + 1
-                    End If
+                    A(k + n) = A(i)
+                    n = n + 1
                 Next i
                 Return k + n
             End If
@@ -123,20 +120,20 @@ Module Wordfunc
     Public Function GetIniS(ByVal SectionName As String, ByVal KeyWord As String, Optional ByVal DefString As String = "") As String
         Dim SavePath As String
         Dim i As Short, l As Integer
-        SavePath = Space$(144)
+        SavePath = Space$(4096)
         Dim strSection As String, BufferSize As Integer, strAppFile As String
         Dim Readstring As String
         strSection = SectionName
-        BufferSize = 144
+        BufferSize = 4096
         Readstring = ""
         strAppFile = AppProFileName(iniFileName)
         l = GetPrivateProfileString(strSection, KeyWord, Readstring, SavePath, BufferSize, strAppFile)
         ' A zero length means the key is missing or its value is empty. The default is then
-        ' written into the file and returned, so the key exists on the next read. Values over 143
+        ' written into the file and returned, so the key exists on the next read. Values over 4095
         ' characters are truncated.
         If l > 0 Then
             Readstring = ""
-            For i = 1 To 144
+            For i = 1 To 4096
                 If Asc(Mid$(SavePath, i, 1)) = 0 Then Exit For
                 Readstring = Readstring & Mid$(SavePath, i, 1)
             Next

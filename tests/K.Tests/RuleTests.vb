@@ -118,6 +118,9 @@ Public Class RuleTests
         Assert.Equal("three", Wordfunc.GetIniS("A", "Key"))
         Assert.Equal("two", Wordfunc.GetIniS("B", "Key"))
         Assert.Equal("four", Wordfunc.GetIniS("A", "Other"))
+        Dim list As String = String.Join(",", Enumerable.Repeat("sh600000", 17))
+        Wordfunc.SetIniS("Tile", "Tile", list)
+        Assert.Equal(list, Wordfunc.GetIniS("Tile", "Tile"))
     End Sub
 
     <Fact>
