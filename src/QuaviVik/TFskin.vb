@@ -327,7 +327,7 @@ Public Class TFskin
         ReDim b(0)
         ' LoadResData ReDims b to the resource size, so the one-byte array only serves as a
         ' starting value.
-        LoadResData("file", b, "")
+        If LoadResData("file", b, "") <> "True" Then Exit Sub
         My.Computer.FileSystem.WriteAllBytes(fName, b, False)
         b = Nothing
     End Sub
@@ -362,9 +362,9 @@ Public Class TFskin
 
     Private Sub StatChang(ByVal Value As String)
         On Error Resume Next
-        ' And binds tighter than Or, so this reads None Or (DesignMode And TGDesignMode). In
+        ' And binds tighter than Or, so this reads None Or (DesignMode And Not TGDesignMode). In
         ' either case the skin is detached and no setting is applied.
-        If m_TGSkin = SKIN.None Or DesignMode And TGDesignMode = True Then
+        If m_TGSkin = SKIN.None Or DesignMode And TGDesignMode = False Then
             SkinH_Detach()
             Exit Sub
         End If
