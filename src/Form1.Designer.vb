@@ -45,7 +45,7 @@ Partial Class Form1
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
         Me.txtCode = New System.Windows.Forms.ToolStripTextBox()
-        Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ToolStripSplitButton1 = New System.Windows.Forms.ToolStripSplitButton()
         Me.chkSan = New System.Windows.Forms.ToolStripMenuItem()
         Me.ChkSen = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
@@ -87,7 +87,7 @@ Partial Class Form1
         Me.ToolStrip1.AutoSize = False
         Me.ToolStrip1.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.ToolStrip1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel1, Me.txtCode, Me.ToolStripTextBox1, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripSeparator2, Me.ToolStripButton4, Me.ToolStripButton5})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel1, Me.txtCode, Me.ToolStripSplitButton1, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripSeparator2, Me.ToolStripButton4, Me.ToolStripButton5})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
@@ -108,14 +108,14 @@ Partial Class Form1
         Me.txtCode.Size = New System.Drawing.Size(100, 30)
         Me.txtCode.Control.MinimumSize = New System.Drawing.Size(100, 0)
         '
-        'ToolStripTextBox1
+        'ToolStripSplitButton1
         '
-        Me.ToolStripTextBox1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.chkSan, Me.ChkSen})
-        Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
-        Me.ToolStripTextBox1.Size = New System.Drawing.Size(47, 27)
-        Me.ToolStripTextBox1.Text = "上证"
-        Me.ToolStripTextBox1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.ToolStripTextBox1.TextImageRelation = System.Windows.Forms.TextImageRelation.TextBeforeImage
+        Me.ToolStripSplitButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.chkSan, Me.ChkSen})
+        Me.ToolStripSplitButton1.Name = "ToolStripSplitButton1"
+        Me.ToolStripSplitButton1.Size = New System.Drawing.Size(47, 27)
+        Me.ToolStripSplitButton1.Text = "上证"
+        Me.ToolStripSplitButton1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.ToolStripSplitButton1.TextImageRelation = System.Windows.Forms.TextImageRelation.TextBeforeImage
         '
         'chkSan
         '
@@ -486,7 +486,7 @@ Partial Class Form1
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripSplitButton1 As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents txtCode As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents chkSan As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ChkSen As System.Windows.Forms.ToolStripMenuItem

@@ -74,9 +74,9 @@ Public Class Form1
         ' Checked to the value it already has raises no change event.
         ChkSen.Checked = Not chkSan.Checked
         If ChkSen.Checked Then
-            Me.ToolStripTextBox1.Text = "深证"
+            Me.ToolStripSplitButton1.Text = "深证"
         Else
-            Me.ToolStripTextBox1.Text = "上证"
+            Me.ToolStripSplitButton1.Text = "上证"
         End If
     End Sub
 
@@ -84,9 +84,9 @@ Public Class Form1
         chkSan.Checked = Not ChkSen.Checked
         ChkSen.Checked = Not chkSan.Checked
         If ChkSen.Checked Then
-            Me.ToolStripTextBox1.Text = "深证"
+            Me.ToolStripSplitButton1.Text = "深证"
         Else
-            Me.ToolStripTextBox1.Text = "上证"
+            Me.ToolStripSplitButton1.Text = "上证"
         End If
     End Sub
 

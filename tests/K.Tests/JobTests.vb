@@ -37,15 +37,15 @@ Public Class JobTests
         Dim f As Form1 = NewForm()
         f.ChkSen.PerformClick()
         Assert.True(f.ChkSen.Checked And Not f.chkSan.Checked)
-        Assert.Equal("深证", f.ToolStripTextBox1.Text)
+        Assert.Equal("深证", f.ToolStripSplitButton1.Text)
         f.ChkSen.PerformClick()
         Assert.True(f.chkSan.Checked And Not f.ChkSen.Checked)
-        Assert.Equal("上证", f.ToolStripTextBox1.Text)
+        Assert.Equal("上证", f.ToolStripSplitButton1.Text)
         f.txtCode.Text = "SZ0"
         Assert.True(f.ChkSen.Checked And Not f.chkSan.Checked)
         f.txtCode.Text = "sh6"
         Assert.True(f.chkSan.Checked And Not f.ChkSen.Checked)
-        Assert.Equal("上证", f.ToolStripTextBox1.Text)
+        Assert.Equal("上证", f.ToolStripSplitButton1.Text)
         f.Close()
     End Sub
 
