@@ -446,18 +446,18 @@ Partial Class Form1
         'TFskin1
         '
         Me.TFskin1.Aero = False
-        Me.TFskin1.TGAlpha = CType(245, Short)
+        Me.TFskin1.TGAlpha = 245
         Me.TFskin1.TGBrightNess = 0
         Me.TFskin1.TGDesignMode = True
         Me.TFskin1.TGHue = 0
-        Me.TFskin1.TGMenuAlpha = CType(255, Short)
+        Me.TFskin1.TGMenuAlpha = 255
         Me.TFskin1.TGSaturation = 0
-        Me.TFskin1.TGShaDowB = CType(0, Short)
+        Me.TFskin1.TGShaDowB = 0
         Me.TFskin1.TGShaDowDarkNess = 0
-        Me.TFskin1.TGShaDowG = CType(0, Short)
-        Me.TFskin1.TGShaDowR = CType(0, Short)
+        Me.TFskin1.TGShaDowG = 0
+        Me.TFskin1.TGShaDowR = 0
         Me.TFskin1.TGShaDowSharpNess = 0
-        Me.TFskin1.TGShaDowSize = CType(0, Short)
+        Me.TFskin1.TGShaDowSize = 0
         Me.TFskin1.TGSkin = K线闹铃.QuaviVik.TFskin.SKIN.MSN
         '
         'Form1
