@@ -45,7 +45,7 @@ Public Class TFskin
     Dim m_TGSkin As SKIN
     Dim m_TGHue As Integer
     Dim m_TGSaturation As Integer
-    Dim m_TGBrightNess
+    Dim m_TGBrightNess As Integer
     Dim m_TGMenuAlpha As Integer
     Dim m_TGAlpha As Integer
     Dim m_TGShaDowSize As Integer
@@ -65,7 +65,6 @@ Public Class TFskin
         m_TGAlpha = 245
         m_TGShaDowSize = 0
         m_TGShaDowSharpNess = 0
-        m_TGShaDowDarkNess = 0
         m_TGShaDowDarkNess = 0
         m_TGShaDowR = 0
         m_TGShaDowG = 0
@@ -313,16 +312,12 @@ Public Class TFskin
         ' missing.
         AppPath = Application.StartupPath
         If AppPath.Substring(AppPath.Length - 1) <> "\" Then AppPath &= "\"
-        Dim a As String = AppPath + "SkinH.tg"
-        Dim b As String = ""
         ' The skin file SkinH.tg must sit in the startup folder. The empty string is passed as the
         ' password. On Error Resume Next hides any failure, including a missing skin.dll.
-        SkinH_AttachEx(a, b)
+        SkinH_AttachEx(AppPath + "SkinH.tg", "")
     End Sub
 
     Private Sub ReleaseRES(ByVal fName As String)
-        Dim AppPath As String = Application.StartupPath
-        If AppPath.Substring(AppPath.Length - 1) <> "\" Then AppPath &= "\"
         Dim b() As Byte
         ReDim b(0)
         ' LoadResData ReDims b to the resource size, so the one-byte array only serves as a
