@@ -260,9 +260,8 @@ Public Class Form1
         ' against it on every refresh.
         HDate = DateAdd(DateInterval.Hour, 1, HDate)
 
-        ' 2 + 1 is MOD_CONTROL plus MOD_ALT. Id 100 is the value WndProc matches and FormClosing
-        ' unregisters.
-        RegisterHotKey(Me.Handle, 100, 2 + 1, 120) 'F9
+        ' Id 100 is the value WndProc matches and FormClosing unregisters.
+        RegisterHotKey(Me.Handle, 100, MOD_CONTROL + MOD_ALT, 120) 'F9
     End Sub
 
     Private Sub DGV_Click(sender As Object, e As EventArgs) Handles DGV.Click
@@ -355,10 +354,9 @@ Public Class Form1
 
     Protected Overrides Sub WndProc(ByRef m As Message)
         If m.Msg = WM_HOTKEY Then
-            Dim s As IntPtr = m.WParam
             ' WParam holds the id given to RegisterHotKey. Show brings back the form hidden by
             ' ToolStripButton5.
-            Select Case s.ToString
+            Select Case m.WParam.ToString
                 Case "100"
 
                     Show()
