@@ -23,15 +23,15 @@ Module Wordfunc
     '返回值为string,Nbytes中包含资源文件的内容、如果FileName<> "" 写入该文件
     Function LoadResData(ByVal ResFile As String, Optional ByRef nByte As Byte() = Nothing, Optional ByVal FileName As String = "") As String
         Try
-            Dim ssembly As System.Reflection.Assembly
-            ssembly = System.Reflection.Assembly.GetExecutingAssembly()
+            Dim executingAssembly As System.Reflection.Assembly
+            executingAssembly = System.Reflection.Assembly.GetExecutingAssembly()
             ' The first manifest resource name supplies the prefix. Everything up to and including
             ' its first dot is kept and ResFile is appended, so "Foo.a.wav" plus "b.wav" gives
             ' "Foo.b.wav". Every sound must share that prefix.
-            Dim resouceNameWithPath As String = ssembly.GetManifestResourceNames()(0)
-            resouceNameWithPath = resouceNameWithPath.Substring(0, InStr(resouceNameWithPath, ".")) + ResFile
+            Dim resourceNameWithPath As String = executingAssembly.GetManifestResourceNames()(0)
+            resourceNameWithPath = resourceNameWithPath.Substring(0, InStr(resourceNameWithPath, ".")) + ResFile
             Dim st As System.IO.Stream
-            st = ssembly.GetManifestResourceStream(resouceNameWithPath)
+            st = executingAssembly.GetManifestResourceStream(resourceNameWithPath)
             ' A name with no matching resource yields Nothing, so st.Length throws. The Catch
             ' turns that into the returned message, so this function never throws.
             ReDim nByte(CInt(st.Length - 1))
@@ -47,12 +47,12 @@ Module Wordfunc
     End Function
     '播放报警声音 
     Sub play(ByVal file As String)
-        Dim l As Byte() = Nothing
-        If LoadResData(file, l, "") <> "True" Then Exit Sub
+        Dim sound As Byte() = Nothing
+        If LoadResData(file, sound, "") <> "True" Then Exit Sub
         ' Stopping first cuts off any sound still playing. WaitToComplete then blocks the caller
         ' until this sound ends.
         My.Computer.Audio.Stop()
-        My.Computer.Audio.Play(l, AudioPlayMode.WaitToComplete)
+        My.Computer.Audio.Play(sound, AudioPlayMode.WaitToComplete)
     End Sub
     '取分解的数据
     'n为取第几个数据 
@@ -118,24 +118,24 @@ Module Wordfunc
     End Function
     '读取INI值
     Public Function GetIniS(ByVal SectionName As String, ByVal KeyWord As String, Optional ByVal DefString As String = "") As String
-        Dim SavePath As String
+        Dim ReadBuffer As String
         Dim i As Short, l As Integer
-        SavePath = Space$(4096)
+        ReadBuffer = Space$(4096)
         Dim strSection As String, BufferSize As Integer, strAppFile As String
         Dim Readstring As String
         strSection = SectionName
         BufferSize = 4096
         Readstring = ""
         strAppFile = AppProFileName(iniFileName)
-        l = GetPrivateProfileString(strSection, KeyWord, Readstring, SavePath, BufferSize, strAppFile)
+        l = GetPrivateProfileString(strSection, KeyWord, Readstring, ReadBuffer, BufferSize, strAppFile)
         ' A zero length means the key is missing or its value is empty. The default is then
         ' written into the file and returned, so the key exists on the next read. Values over 4095
         ' characters are truncated.
         If l > 0 Then
             Readstring = ""
-            For i = 1 To 4096
-                If Asc(Mid$(SavePath, i, 1)) = 0 Then Exit For
-                Readstring = Readstring & Mid$(SavePath, i, 1)
+            For i = 1 To BufferSize
+                If Asc(Mid$(ReadBuffer, i, 1)) = 0 Then Exit For
+                Readstring = Readstring & Mid$(ReadBuffer, i, 1)
             Next
         Else
             strAppFile = AppProFileName(iniFileName)
