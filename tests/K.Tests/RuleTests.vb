@@ -1,7 +1,7 @@
 Imports System.IO
 Imports K线闹铃
 
-''' <summary>The rules, branches and error paths that the jobs rest on, related cases together.</summary>
+''' <summary>The rules, branches and error paths that the features rest on, related cases together.</summary>
 Public Class RuleTests
     Private Const BadCode As String = "检查代码，重新填写！"
 

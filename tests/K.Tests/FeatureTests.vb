@@ -1,7 +1,7 @@
 Imports K线闹铃
 
-''' <summary>One test for each job of the program, through Form1 as the program starts it.</summary>
-Public Class JobTests
+''' <summary>One test for each feature of the program, through Form1 as the program starts it.</summary>
+Public Class FeatureTests
     <Fact>
     Public Sub StartShowsTheGridAndReloadsTheSavedList()
         Dim f As Form1 = Nothing
