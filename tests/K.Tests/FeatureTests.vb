@@ -26,8 +26,7 @@ Public Class FeatureTests
         Assert.Equal("sh600000,sz000001", Codes(f))
         Assert.Equal("浦发银行", f.DGV.Rows(0).Cells(4).Value)
         Assert.Equal(11.0F, f.DGV.Rows(1).Cells(5).Value)
-        f.txtCode.Text = "sz000002"
-        QuotesDown(Sub() Assert.NotNull(Answering(DialogResult.OK, Sub() f.ToolStripButton1.PerformClick())))
+        QuotesDown(Sub() Assert.NotNull(Add(f, "sz000002")))
         Assert.Equal("sh600000,sz000001", Codes(f))
         f.Close()
     End Sub

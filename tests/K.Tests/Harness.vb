@@ -129,6 +129,12 @@ Module Harness
         Return text
     End Function
 
+    ''' <summary>Types code into the code box, clicks 添加, and gives back the text of the message box it shows.</summary>
+    Function Add(ByVal f As Form1, ByVal code As String) As String
+        f.txtCode.Text = code
+        Return Answering(DialogResult.OK, Sub() f.ToolStripButton1.PerformClick())
+    End Function
+
     ''' <summary>What the media-player stand-in writes to Console.Error while action runs.</summary>
     Function Played(ByVal action As Action) As String
         Dim saved As TextWriter = Console.Error

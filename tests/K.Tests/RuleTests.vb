@@ -13,11 +13,6 @@ Public Class RuleTests
         Return file
     End Function
 
-    Private Shared Function Add(ByVal f As Form1, ByVal code As String) As String
-        f.txtCode.Text = code
-        Return Answering(DialogResult.OK, Sub() f.ToolStripButton1.PerformClick())
-    End Function
-
     <Fact>
     Public Sub AddChecksLengthAndRejectsUnknownCodes()
         Dim f As Form1 = NewForm()
