@@ -124,7 +124,7 @@ Module Wordfunc
         Dim strSection As String, BufferSize As Integer, strAppFile As String
         Dim Readstring As String
         strSection = SectionName
-        BufferSize = 4096
+        BufferSize = Len(ReadBuffer)
         Readstring = ""
         strAppFile = AppProFileName(iniFileName)
         l = GetPrivateProfileString(strSection, KeyWord, Readstring, ReadBuffer, BufferSize, strAppFile)
